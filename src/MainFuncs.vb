@@ -116,8 +116,8 @@ Public Class Problem
         ' When no item produces text, the whole problem block is left out.
         If res <> "" Then
             comm = comm.Replace("[item]", res)
-            ' Uses current_mark from the last Get_Mark; mark 10 and current_mark 7 give "-3".
-            comm = comm.Replace("[mark]", (current_mark - mark).ToString)
+            ' Uses current_mark from the last Get_Mark, the deduction, as the item and task templates do.
+            comm = comm.Replace("[mark]", current_mark.ToString)
             comm = comm.Replace("[name]", name)
             comm = comm.Replace("[br]", vbNewLine)
         Else
@@ -284,8 +284,7 @@ Public Class Task
         Next
         If res <> "" Then
             comm = comm.Replace("[problem]", res)
-            ' Here [mark] is current_mark itself, unlike the problem template, which uses
-            ' current_mark - mark.
+            ' Here [mark] is current_mark itself, as in the problem template.
             comm = comm.Replace("[mark]", current_mark.ToString)
             comm = comm.Replace("[name]", name)
             comm = comm.Replace("[br]", vbNewLine)
