@@ -47,7 +47,7 @@ Friend Module Support
                </task>.ToString()
     End Function
 
-    ''' <summary>Opens the first task of the list in the working folder, as Start does on a double click.</summary>
+    ''' <summary>Opens the first task of the list in the working folder, as the Start button does.</summary>
     Public Function OpenTask() As MarkWindow
         Handler(Welcome, "refresh_Click")
         Welcome.taskList.SelectedIndex = 0
