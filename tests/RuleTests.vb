@@ -71,13 +71,7 @@ Public Class RuleTests
     <Fact>
     Public Sub TaskListShowsAMessageAndSkipsAnUnreadableFile()
         NewFolder(TaskXml("Lab", 1, 3), "not xml")
-        Dim message As Boolean = False
-        AnswerNextWindow(Sub(window)
-                             message = True
-                             window.Close()
-                         End Sub)
-        Handler(Welcome, "refresh_Click")
-        Assert.True(message)
+        Assert.True(ClosesAWindow(Sub() Handler(Welcome, "refresh_Click")))
         Assert.Equal({"Lab (3 Days)"}, Welcome.taskList.Items.Cast(Of String)())
     End Sub
 
@@ -86,25 +80,13 @@ Public Class RuleTests
         Dim xml As XElement = New XElement(Templates)
         xml.@mark = "12"
         Dim task As Task = LoadTask(xml)
-        Dim warned As Boolean = False
-        AnswerNextWindow(Sub(window)
-                             warned = True
-                             window.Close()
-                         End Sub)
-        task.Check_Mark()
-        Assert.True(warned)
+        Assert.True(ClosesAWindow(AddressOf task.Check_Mark))
     End Sub
 
     <Fact>
     Public Sub OpeningWithoutVisualStudioSaysSo()
         NewFolder()
         File.Delete("vs_path.txt")
-        Dim told As Boolean = False
-        AnswerNextWindow(Sub(window)
-                             told = True
-                             window.Close()
-                         End Sub)
-        OpenTask()
-        Assert.True(told)
+        Assert.True(ClosesAWindow(Sub() OpenTask()))
     End Sub
 End Class

@@ -88,6 +88,20 @@ Friend Module Support
         timer.Start()
     End Sub
 
+    ''' <summary>
+    ''' Runs the action and tells whether a window, such as a message box, opened meanwhile; it is
+    ''' closed.
+    ''' </summary>
+    Public Function ClosesAWindow(action As Action) As Boolean
+        Dim opened As Boolean = False
+        AnswerNextWindow(Sub(window)
+                             opened = True
+                             window.Close()
+                         End Sub)
+        action()
+        Return opened
+    End Function
+
     ''' <summary>Pumps the message loop until the condition holds, for at most the seconds given.</summary>
     Public Function WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 15) As Boolean
         Dim until As Date = Date.Now.AddSeconds(seconds)
