@@ -80,7 +80,7 @@ Public Class MarkWindow
                         ' The directory of the last dropped file is used for all of them, so the
                         ' dropped files are expected to share one folder.
                         ex_path = Find_File_Dir(path)
-                        If (f_name.EndsWith("cpp") Or f_name.EndsWith("c") Or f_name.EndsWith("C") Or f_name.EndsWith("CPP")) AndAlso File_Interest_Word(f_name) > best_num Then
+                        If (f_name.EndsWith(".cpp") Or f_name.EndsWith(".c")) AndAlso File_Interest_Word(f_name) > best_num Then
                             ex_name = f_name
                             best_num = File_Interest_Word(f_name)
                         End If
@@ -124,7 +124,7 @@ Public Class MarkWindow
                 bat_p.Write("@cl ")
                 For Each path As String In A
                     Dim f_name As String = Find_File_Name(path)
-                    If f_name.EndsWith("cpp") Or f_name.EndsWith("c") Or f_name.EndsWith("C") Or f_name.EndsWith("CPP") Then
+                    If f_name.ToLower.EndsWith(".cpp") Or f_name.ToLower.EndsWith(".c") Then
                         bat_p.Write("""" & f_name & """")
                         bat_p.Write(" ")
                     End If

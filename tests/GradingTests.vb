@@ -128,6 +128,24 @@ Public Class GradingTests
         Assert.Equal(feedback, Clipboard.GetText())
     End Sub
 
+    ''' <summary>
+    ''' The drop writes compile.bat before it runs it. Backslashes are plain characters on Linux, so
+    ''' "hw\x" names a file of the working folder; on Windows it is a file of the folder hw. The drop
+    ''' copies by the lowercased name, which Windows finds whatever the case on disk.
+    ''' </summary>
+    <Fact>
+    Public Sub DroppedSourcesAreCompiledAfterTheMainFile()
+        NewFolder()
+        Dim mark As MarkWindow = OpenTask()
+        For Each name In {"hw\ex12.doc", "hw\main.c", "hw\util.cpp"}
+            File.WriteAllText(name, "")
+        Next
+        Dim drop As New DataObject(DataFormats.FileDrop, New String() {"hw\ex12.doc", "hw\main.c", "hw\Util.Cpp"})
+        ' Mono's Shell cannot start compile.bat, so the drop ends with a message.
+        ClosesAWindow(Sub() Handler(mark, "MarkWindow_DragDrop", New DragEventArgs(drop, 0, 0, 0, DragDropEffects.All, DragDropEffects.Move)))
+        Assert.Contains("@cl ""main.c"" ""Util.Cpp"" /EHsc /Fe""main.exe""", File.ReadAllText("hw\main\compile.bat"))
+    End Sub
+
     <Fact>
     Public Sub MarkClickRecomputesAndFeedbackDoubleClickFillsTheForm()
         NewFolder()
