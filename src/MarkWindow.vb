@@ -359,7 +359,7 @@ Public Class MarkWindow
             ' Text starts 3 px right of and 4 px below each row's corner.
             r.Location = New Point(3, 4) + CType(r.Location, Size)
             e.Graphics.DrawString(commList.Items(e.Index).ToString(), e.Font, _
-                New SolidBrush(Color.Black), r)
+                Brushes.Black, r)
         End If
     End Sub
 

@@ -78,7 +78,9 @@ Public Class Welcome
         e.DrawFocusRectangle()
         Dim txtRectBounds As Rectangle = e.Bounds
         txtRectBounds.Location += New Size(3, 3)
-        e.Graphics.DrawString(" ○ " + taskList.Items(e.Index).ToString, e.Font, New SolidBrush(Drawing.Color.Black), txtRectBounds)
+        If e.Index >= 0 Then
+            e.Graphics.DrawString(" ○ " + taskList.Items(e.Index).ToString, e.Font, Brushes.Black, txtRectBounds)
+        End If
     End Sub
 
     Private Sub taskList_SelectedIndexChanged(sender As Object, e As EventArgs) Handles taskList.SelectedIndexChanged

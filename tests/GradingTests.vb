@@ -12,6 +12,10 @@ Public Class GradingTests
         Welcome.taskList.SelectedIndex = 1
         Handler(Welcome, "startgrade_Click")
         Assert.EndsWith("Remaining:40 days", Welcome.Mark.taskName.Text)
+        ' An owner-drawn list with no row to draw is painted with index -1.
+        Using canvas As New Bitmap(100, 20), g As Graphics = Graphics.FromImage(canvas)
+            Handler(Welcome, "taskList_DrawItem", New DrawItemEventArgs(g, Welcome.taskList.Font, New Rectangle(0, 0, 100, 20), -1, DrawItemState.None))
+        End Using
     End Sub
 
     <Fact>
