@@ -225,7 +225,7 @@ Public Class Task
                 Add(root)
                 Get_Style(root)
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
         End If
 

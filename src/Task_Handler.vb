@@ -24,7 +24,7 @@ Public Class Tasks
                         tasks.Add(task)
                     End If
                 Catch ex As Exception
-                    MsgBox(1)
+                    MsgBox(firstFile.Name & ": " & ex.Message)
                 End Try
             End If
         Next

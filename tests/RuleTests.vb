@@ -64,7 +64,9 @@ Public Class RuleTests
         NewFolder()
         File.WriteAllText("task/broken.ta", "<task name=""Broken"" mark=""10""><problem")
         File.WriteAllText("task/other.xml", Templates.ToString())
-        Assert.Empty(New Task(Path.GetFullPath("task/broken.ta")).problems)
+        Dim broken As Task = Nothing
+        Assert.True(ClosesAWindow(Sub() broken = New Task(Path.GetFullPath("task/broken.ta"))))
+        Assert.Empty(broken.problems)
         Assert.Empty(New Task(Path.GetFullPath("task/other.xml")).problems)
     End Sub
 
