@@ -24,7 +24,7 @@ Public Class MarkWindow
     ''' </summary>
     Private ver_id As String = "3.2" '版本号
 
-    Private Declare Function GetKeyState Lib "user32" (ByVal nVirtKey As Long) As Integer
+    Private Declare Function GetKeyState Lib "user32" (ByVal nVirtKey As Integer) As Integer
 
     ''' <summary>
     ''' Returns the text after the last backslash, or the whole string if it has none.

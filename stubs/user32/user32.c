@@ -2,7 +2,6 @@
  * Mono finds it as libuser32.so. It does the real work of that one call: it reads the keyboard
  * state of the X display (XQueryKeymap) for the two keys the program asks about, Delete (46)
  * and Ctrl (17, either Ctrl key), and returns 0x8000 while the key is down. */
-#include <stdint.h>
 #include <X11/Xlib.h>
 #include <X11/keysym.h>
 
@@ -14,7 +13,7 @@ static int is_down(const char keys[32], KeySym sym)
     return code != 0 && (keys[code / 8] & (1 << (code % 8)));
 }
 
-int GetKeyState(int64_t nVirtKey)
+int GetKeyState(int nVirtKey)
 {
     char keys[32];
     int down = 0;
