@@ -212,8 +212,8 @@ Public Class MarkWindow
     End Sub
 
     Public Sub Start(ByVal task As Task_item)
-        ' The threads started by get_i and pushMsg_Click write to Msg and dinfo directly, and with
-        ' this off WinForms does not throw on those calls.
+        ' The thread started by pushMsg_Click reads Msg.Text directly, and with this off WinForms
+        ' does not throw on that call; the threads' writes to Msg and dinfo go through BeginInvoke.
         Control.CheckForIllegalCrossThreadCalls = False
         Task_info = task
         taskName.Text = Task_info.name & " | Deadline:" & Task_info.ddl.ToString("yyyy-MM-dd") & " | Remaining:" & Task_info.days.ToString & " days"
@@ -408,6 +408,8 @@ Public Class MarkWindow
     End Sub
 
     Private Sub get_i()
+        ' BeginInvoke needs the window handle; Start runs before the first Show, so it is made here.
+        If Not IsHandleCreated Then CreateHandle()
         Msg.ForeColor = Color.Red
         ' Both requests run on their own threads and are not awaited, so the form appears before
         ' the notices arrive; red marks a fetch still pending.
@@ -430,13 +432,13 @@ Public Class MarkWindow
                 Dim respReader As New StreamReader(respStream, Encoding.UTF8)
 
                 Msg_get0 = respReader.ReadToEnd()
-                Msg.Text = Msg_get0
-                Msg.ForeColor = Color.Lime
+                BeginInvoke(Sub() Msg.Text = Msg_get0)
+                BeginInvoke(Sub() Msg.ForeColor = Color.Lime)
             End Using
 
         Catch ex As Exception
-            Msg.Text = "No Internet"
-            Msg.ForeColor = Color.Orange
+            BeginInvoke(Sub() Msg.Text = "No Internet")
+            BeginInvoke(Sub() Msg.ForeColor = Color.Orange)
         End Try
     End Sub
 
@@ -461,14 +463,14 @@ Public Class MarkWindow
                 ' after showing the second field if the first is "kill". A comma inside the text
                 ' changes the count.
                 If (Msg_get0.Split(",").Count = 2) Then
-                    dinfo.Text = Msg_get0.Split(",")(0)
+                    BeginInvoke(Sub() dinfo.Text = Msg_get0.Split(",")(0))
                     href_link = Msg_get0.Split(",")(1)
-                    dinfo.Visible = True
+                    BeginInvoke(Sub() dinfo.Visible = True)
                 ElseIf Msg_get0.Split(",").Count = 3 Then
                     If ver_id <> Msg_get0.Split(",")(0) Then
-                        dinfo.Text = Msg_get0.Split(",")(1)
+                        BeginInvoke(Sub() dinfo.Text = Msg_get0.Split(",")(1))
                         href_link = Msg_get0.Split(",")(2)
-                        dinfo.Visible = True
+                        BeginInvoke(Sub() dinfo.Visible = True)
                     End If
                 ElseIf Msg_get0.Split(",").Count = 4 Then
                     If Msg_get0.Split(",")(0) = "kill" Then
@@ -502,14 +504,14 @@ Public Class MarkWindow
                     respReader = New StreamReader(respStream, Encoding.UTF8)
 
                     Msg_get_push = respReader.ReadToEnd()
-                    Msg.ForeColor = Color.Lime
+                    BeginInvoke(Sub() Msg.ForeColor = Color.Lime)
                 End Using
             Else
                 MsgBox("Too many words!")
             End If
         Catch ex As Exception
-            Msg.Text = "No Internet"
-            Msg.ForeColor = Color.Orange
+            BeginInvoke(Sub() Msg.Text = "No Internet")
+            BeginInvoke(Sub() Msg.ForeColor = Color.Orange)
         End Try
     End Sub
 
