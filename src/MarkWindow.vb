@@ -488,14 +488,14 @@ Public Class MarkWindow
     Private Sub push_info()
 
         Try
-            ' Only "+" is escaped, because a raw "+" in a query string reads as a space.
+            ' The whole text is escaped, so "+", "&", "#", "%" and non-ASCII text reach the server as
+            ' typed.
             If Msg.Text.Length < 1024 Then
                 Dim pushReq_info As HttpWebRequest
                 Dim respReader As StreamReader
                 Dim Msg_get_push As String
 
-                Dim puText As String = Msg.Text
-                puText = puText.Replace("+", "%2B")
+                Dim puText As String = Uri.EscapeDataString(Msg.Text)
                 pushReq_info = CType(WebRequest.Create("http://www.grade-notes.example/cst.asp?txt=" & puText), HttpWebRequest)
                 pushReq_info.Method = "GET"
 
