@@ -242,9 +242,9 @@ Public Class MarkWindow
             is_vs = True
         ElseIf System.IO.File.Exists("vs_path.txt") = True Then
             Dim vs_path_reader As New StreamReader("vs_path.txt", System.Text.Encoding.Default)
-            vs_path = vs_path_reader.ReadLine()
+            vs_path = If(vs_path_reader.ReadLine(), "")
             ' The trailing backslash lets vs_path & "vcvars32.bat" form a full path.
-            If Mid(vs_path, vs_path.Length, 1) <> "\" Then
+            If Not vs_path.EndsWith("\") Then
                 vs_path = vs_path & "\"
             End If
             vs_path_reader.Close()
