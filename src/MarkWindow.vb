@@ -389,7 +389,7 @@ Public Class MarkWindow
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Nextone.Click
+    Private Sub Nextone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Nextone.Click
         thisTask.Get_Mark(True)
         thisTask.problems(0).butSub()
         ' Clipboard.SetText throws on an empty string, and the colours only turn green when

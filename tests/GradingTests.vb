@@ -125,7 +125,7 @@ Public Class GradingTests
         mark.commList.SelectedIndex = 0
         Handler(mark, "commList_Click")
         Dim feedback As String = mark.txtDisplay.Text
-        Handler(mark, "Button1_Click")
+        Handler(mark, "Nextone_Click")
         Assert.All(mark.thisTask.problems.SelectMany(Function(p) p.items).SelectMany(Function(i) i.sub_items), Sub(s) Assert.False(s.ismarked))
         Assert.Equal("□ (-2) Wrong output", mark.commList.Items(0))
         Assert.Equal(Color.LightGreen, mark.txtDisplay.BackColor)
