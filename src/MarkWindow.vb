@@ -282,10 +282,10 @@ Public Class MarkWindow
         If commList.SelectedIndex >= 0 Then
             Dim isScK As Boolean = False
 
-            ' The high bit of GetKeyState is set while the key is held down. Holding Delete (46)
-            ' while clicking removes the comment, holding Ctrl (17) opens it for editing, and a
+            ' The high bit of GetKeyState is set while the key is held down. Holding Delete
+            ' while clicking removes the comment, holding Ctrl opens it for editing, and a
             ' plain click only toggles it.
-            If GetKeyState(46) And &H8000 Then
+            If GetKeyState(Keys.Delete) And &H8000 Then
                 isScK = True
                 Dim ma_xnode As XmlNode = Item.select_item.xnode
 
@@ -300,7 +300,7 @@ Public Class MarkWindow
                 Item.select_item.sub_items.RemoveAt(commList.SelectedIndex)
             End If
 
-            If GetKeyState(17) And &H8000 Then
+            If GetKeyState(Keys.ControlKey) And &H8000 Then
                 isScK = True
                 Dim ma_xnode As XmlNode = Item.select_item.xnode
 

@@ -12,8 +12,8 @@ Public Class Welcome
 
         Dim res As Integer
         res = MsgBox("欢迎使用Grade 3，该软件为免费测试版，作者不对任何该软件造成的任何不利的后果负责，接受请点击（是）继续使用，否则请点击（否）关闭，谢谢！ Welcome to Grade 3. This app is a free version for testing. The developer has no responsibility for any bad result. Click (Yes) to use it or (No) to close it. Thanks.", MsgBoxStyle.YesNo, "欢迎和免责声明")
-        ' 7 means the user chose No, and End stops the application at once.
-        If res = 7 Then
+        ' End stops the application at once.
+        If res = MsgBoxResult.No Then
             End
         End If
 
