@@ -58,13 +58,13 @@ Public Class Item
         Dim subs As Xml.XmlNodeList = node.SelectNodes("sub")
 
         For Each n As Xml.XmlNode In subs
-            Dim tier As New Sub_item
-            tier.name = xmlp.getAttr(n, "name")
-            tier.mark = CInt(xmlp.getAttr(n, "mark"))
-            tier.comments = xmlp.getText(n)
-            tier.ismarked = False
+            Dim sub_t As New Sub_item
+            sub_t.name = xmlp.getAttr(n, "name")
+            sub_t.mark = CInt(xmlp.getAttr(n, "mark"))
+            sub_t.comments = xmlp.getText(n)
+            sub_t.ismarked = False
 
-            sub_items.Add(tier)
+            sub_items.Add(sub_t)
         Next
         xnode = node
     End Sub

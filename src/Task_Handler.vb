@@ -6,25 +6,25 @@ Public Class Tasks
     End Sub
     Sub add(ByVal xmlpath As String)
         Dim DI As New IO.DirectoryInfo("task")
-        Dim firstFile As IO.FileInfo
-        For Each firstFile In DI.GetFiles
+        Dim task_file As IO.FileInfo
+        For Each task_file In DI.GetFiles
             ' Only the text after the last dot counts, and the match is case-sensitive, so a name
             ' ending ".TA" is skipped.
-            If firstFile.Name.Split(".")(firstFile.Name.Split(".").Count - 1) = "ta" Then
+            If task_file.Name.Split(".")(task_file.Name.Split(".").Count - 1) = "ta" Then
                 Dim readerXml As New System.Xml.XmlDocument
                 Try
-                    readerXml.Load(firstFile.FullName)
-                    Dim sr As Xml.XmlNode = readerXml.SelectSingleNode("task")
+                    readerXml.Load(task_file.FullName)
+                    Dim task_node As Xml.XmlNode = readerXml.SelectSingleNode("task")
                     ' A ddl that CDate cannot parse throws, so that file is skipped; a non-numeric
                     ' mark becomes 0.
-                    Dim task As New Task_item(xmlp.getAttr(sr, "name"), firstFile.FullName, Val(xmlp.getAttr(sr, "mark")), CDate(xmlp.getAttr(sr, "ddl")), xmlp.getAttr(sr, "update"))
+                    Dim task As New Task_item(xmlp.getAttr(task_node, "name"), task_file.FullName, Val(xmlp.getAttr(task_node, "mark")), CDate(xmlp.getAttr(task_node, "ddl")), xmlp.getAttr(task_node, "update"))
                     If task.days >= 0 Then
                         tasks.Add(task)
                     Else
                         tasks.Add(task)
                     End If
                 Catch ex As Exception
-                    MsgBox(firstFile.Name & ": " & ex.Message)
+                    MsgBox(task_file.Name & ": " & ex.Message)
                 End Try
             End If
         Next
