@@ -600,7 +600,6 @@ Public Class MarkWindow
     ''' </summary>
     Public Sub modify_comm(ByVal name As String, ByVal mark As Integer, ByVal comm As String, ByRef elem As XmlElement, ByRef sub_t As Sub_item)
         If name <> "" Then
-            Dim ma_xnode As XmlNode = Item.select_item.xnode
             elem.SetAttribute("mark", mark.ToString)
             elem.SetAttribute("name", name)
             elem.InnerText = comm
